@@ -11,6 +11,8 @@ Module Program
         ' Runs the message loop with no startup form, so the tray icon is the only UI. The loop
         ' ends when Application.Exit is called.
         Application.Run(appContext)
+        ' Disposing the context removes the tray icon before the process ends.
+        appContext.Dispose()
 
     End Sub
 

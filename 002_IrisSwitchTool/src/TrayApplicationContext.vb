@@ -7,9 +7,11 @@ Public Class TrayApplicationContext
 
     'Overrides the design to dispose manager on exit
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
-        ' Disposing the manager also disposes its tray icon, so the icon does not stay in the
-        ' notification area after exit.
+        ' The tray icon is disposed with the manager, so the icon does not stay in the
+        ' notification area after exit. Mono's NotifyIcon does not join the manager's
+        ' container, so it is disposed here by name.
         If disposing Then
+            manager.TrayIcon.Dispose()
             manager.Dispose()
         End If
         MyBase.Dispose(disposing)

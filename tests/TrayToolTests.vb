@@ -24,6 +24,14 @@ Public Class TrayToolTests
         End Using
     End Sub
 
+    ''' <summary>The camera's values are written and VideoFormat and VideoInfo are gone.</summary>
+    Private Shared Sub AssertVideoSettings(ByVal device As String, ByVal values As Integer())
+        Dim video = ReadKey(Microsoft.Win32.Registry.CurrentUser, VideoKey)
+        Assert.Equal(device, video("VideoDeviceDesc"))
+        Assert.Equal(values, {"Brightness", "OutputEnable", "Contrast", "Hue", "Saturation", "Sharpness"}.Select(Function(n) CInt(video(n))))
+        Assert.False(video.ContainsKey("VideoFormat") OrElse video.ContainsKey("VideoInfo"))
+    End Sub
+
     Private Function CheckedItems() As String()
         tray.RightClickMenu.Show(0, 0)
         tray.RightClickMenu.Close()
@@ -62,10 +70,7 @@ Public Class TrayToolTests
         tray.IrisHDMenuItem.PerformClick()
         Assert.True(IsRegistered(HDClass))
         Assert.False(IsRegistered(ClassicClass))
-        Dim video = ReadKey(Microsoft.Win32.Registry.CurrentUser, VideoKey)
-        Assert.Equal("Iris HD", video("VideoDeviceDesc"))
-        Assert.Equal({55, 1, 0, 0, 7, 44}, {"Brightness", "OutputEnable", "Contrast", "Hue", "Saturation", "Sharpness"}.Select(Function(n) CInt(video(n))))
-        Assert.False(video.ContainsKey("VideoFormat") OrElse video.ContainsKey("VideoInfo"))
+        AssertVideoSettings("Iris HD", {55, 1, 0, 0, 7, 44})
     End Sub
 
     <Fact>
@@ -75,10 +80,7 @@ Public Class TrayToolTests
         tray.IrisSDMenuItem.PerformClick()
         Assert.True(IsRegistered(ClassicClass))
         Assert.False(IsRegistered(HDClass))
-        Dim video = ReadKey(Microsoft.Win32.Registry.CurrentUser, VideoKey)
-        Assert.Equal("Iris", video("VideoDeviceDesc"))
-        Assert.Equal({128, 1, 128, 0, 255, 2}, {"Brightness", "OutputEnable", "Contrast", "Hue", "Saturation", "Sharpness"}.Select(Function(n) CInt(video(n))))
-        Assert.False(video.ContainsKey("VideoFormat") OrElse video.ContainsKey("VideoInfo"))
+        AssertVideoSettings("Iris", {128, 1, 128, 0, 255, 2})
     End Sub
 
     <Fact>

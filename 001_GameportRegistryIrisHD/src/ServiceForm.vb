@@ -38,9 +38,10 @@ Public Class ServiceForm
         ButtonMode = Me.ModeComboBox.SelectedIndex
         MillisecDuration = Me.DurationTextBox.Text
 
-        ' Values are written as strings under the same key the form reads from.
-        My.Computer.Registry.SetValue("HKEY_LOCAL_MACHINE\SOFTWARE\Wow6432Node\NET GmbH\HD Dental", "GP_Button", ButtonNumber, Microsoft.Win32.RegistryValueKind.String)
-        My.Computer.Registry.SetValue("HKEY_LOCAL_MACHINE\SOFTWARE\Wow6432Node\NET GmbH\HD Dental", "GP_Mode", ButtonMode, Microsoft.Win32.RegistryValueKind.String)
+        ' Values are written as strings under the same key the form reads from; a list with no
+        ' item selected writes nothing.
+        If Me.ButtonComboBox.SelectedIndex >= 0 Then My.Computer.Registry.SetValue("HKEY_LOCAL_MACHINE\SOFTWARE\Wow6432Node\NET GmbH\HD Dental", "GP_Button", ButtonNumber, Microsoft.Win32.RegistryValueKind.String)
+        If Me.ModeComboBox.SelectedIndex >= 0 Then My.Computer.Registry.SetValue("HKEY_LOCAL_MACHINE\SOFTWARE\Wow6432Node\NET GmbH\HD Dental", "GP_Mode", ButtonMode, Microsoft.Win32.RegistryValueKind.String)
         My.Computer.Registry.SetValue("HKEY_LOCAL_MACHINE\SOFTWARE\Wow6432Node\NET GmbH\HD Dental", "GP_PulseTime", MillisecDuration, Microsoft.Win32.RegistryValueKind.String)
         ApplyButton.Enabled = False
 

@@ -122,7 +122,7 @@ Module Program
             p.WaitForExit()
 
             ' The False argument makes a missing key a no-op instead of an exception.
-            My.Computer.Registry.ClassesRoot.DeleteSubKey("HKEY_CLASSES_ROOT\WOW6432Node\CLSID\{4EB9D747-65C6-4850-8972-01C6C039FFBC}\InprocServer32", False)
+            My.Computer.Registry.ClassesRoot.DeleteSubKey("WOW6432Node\CLSID\{4EB9D747-65C6-4850-8972-01C6C039FFBC}\InprocServer32", False)
         Else
             p.StartInfo.FileName = System32folder & "regsvr32.exe"
             p.StartInfo.Arguments = "/u /s " + System32folder & "netvecam.ax"
@@ -132,7 +132,7 @@ Module Program
             p.Start()
             p.WaitForExit()
 
-            My.Computer.Registry.ClassesRoot.DeleteSubKey("HKEY_CLASSES_ROOT\CLSID\{4EB9D747-65C6-4850-8972-01C6C039FFBC}\InprocServer32", False)
+            My.Computer.Registry.ClassesRoot.DeleteSubKey("CLSID\{4EB9D747-65C6-4850-8972-01C6C039FFBC}\InprocServer32", False)
         End If
     End Sub
 

@@ -73,6 +73,7 @@ Module Program
             p.Start()
             p.WaitForExit()
         End If
+        p.Dispose()
 
         'Set the registry values for the Iris Direct 2
         Try
@@ -92,8 +93,10 @@ Module Program
 
                 ' DeleteValue throws when the value is absent. The values already written stay,
                 ' VideoInfo is then not deleted, and the Catch hides the error.
-                My.Computer.Registry.CurrentUser.OpenSubKey("SOFTWARE\Eaglesoft\Chairside\Video\WDM", True).DeleteValue("VideoFormat")
-                My.Computer.Registry.CurrentUser.OpenSubKey("SOFTWARE\Eaglesoft\Chairside\Video\WDM", True).DeleteValue("VideoInfo")
+                Using WDMKey = My.Computer.Registry.CurrentUser.OpenSubKey("SOFTWARE\Eaglesoft\Chairside\Video\WDM", True)
+                    WDMKey.DeleteValue("VideoFormat")
+                    WDMKey.DeleteValue("VideoInfo")
+                End Using
             End If
         Catch ex As Exception
         End Try
@@ -134,6 +137,7 @@ Module Program
 
             My.Computer.Registry.ClassesRoot.DeleteSubKey("CLSID\{4EB9D747-65C6-4850-8972-01C6C039FFBC}\InprocServer32", False)
         End If
+        p.Dispose()
     End Sub
 
     ''' <summary>
@@ -165,6 +169,7 @@ Module Program
             p.Start()
             p.WaitForExit()
         End If
+        p.Dispose()
 
 
         'Set the registry values for the Iris Direct HD
@@ -183,8 +188,10 @@ Module Program
                 My.Computer.Registry.SetValue("HKEY_CURRENT_USER\SOFTWARE\Eaglesoft\Chairside\Video\WDM", "Saturation", 7, Microsoft.Win32.RegistryValueKind.DWord)
                 My.Computer.Registry.SetValue("HKEY_CURRENT_USER\SOFTWARE\Eaglesoft\Chairside\Video\WDM", "Sharpness", 44, Microsoft.Win32.RegistryValueKind.DWord)
 
-                My.Computer.Registry.CurrentUser.OpenSubKey("SOFTWARE\Eaglesoft\Chairside\Video\WDM", True).DeleteValue("VideoFormat")
-                My.Computer.Registry.CurrentUser.OpenSubKey("SOFTWARE\Eaglesoft\Chairside\Video\WDM", True).DeleteValue("VideoInfo")
+                Using WDMKey = My.Computer.Registry.CurrentUser.OpenSubKey("SOFTWARE\Eaglesoft\Chairside\Video\WDM", True)
+                    WDMKey.DeleteValue("VideoFormat")
+                    WDMKey.DeleteValue("VideoInfo")
+                End Using
             End If
         Catch ex As Exception
         End Try
@@ -224,6 +231,7 @@ Module Program
             My.Computer.Registry.ClassesRoot.DeleteSubKeyTree("CLSID\{806FE53D-C34B-40D6-A767-308F2B260D2A}\InprocServer32", False)
             My.Computer.Registry.ClassesRoot.DeleteSubKeyTree("CLSID\{860BB310-5D01-11D0-BD3B-00A0C911CE86}\Instance\{806FE53D-C34B-40D6-A767-308F2B260D2A}", False)
         End If
+        p.Dispose()
     End Sub
 
 End Module

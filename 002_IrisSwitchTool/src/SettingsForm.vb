@@ -44,6 +44,7 @@ Public Class SettingsForm
             wizardProcess.Start()
             wizardProcess.WaitForExit()
         End If
+        wizardProcess.Dispose()
 
     End Sub
 
@@ -84,6 +85,7 @@ Public Class SettingsForm
             wizardProcess.WaitForExit()
 
         End If
+        wizardProcess.Dispose()
 
     End Sub
 

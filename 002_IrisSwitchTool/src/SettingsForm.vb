@@ -5,46 +5,45 @@ Public Class SettingsForm
 
     Private Sub UnregisterButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles UnregisterButton.Click
 
-        ' On a 64-bit OS the SysWOW64 copies are used, so the 32-bit regsvr32 handles the filters;
-        ' the variable names do not match the folders they hold.
-        Dim sFolderL As String = Environment.GetFolderPath(Environment.SpecialFolder.Windows)
-        Dim sFolderx86 As String = sFolderL & "\System32\"
-        Dim sFolderx64 As String = sFolderL & "\SysWOW64\"
+        ' On a 64-bit OS the SysWOW64 copies are used, so the 32-bit regsvr32 handles the filters.
+        Dim WindowsFolder As String = Environment.GetFolderPath(Environment.SpecialFolder.Windows)
+        Dim System32folder As String = WindowsFolder & "\System32\"
+        Dim SYSWOW64folder As String = WindowsFolder & "\SysWOW64\"
 
-        Dim wizardProcess As New Process
+        Dim regsvr32Process As New Process
         If Environment.Is64BitOperatingSystem Then
 
-            wizardProcess.StartInfo.FileName = sFolderx64 & "regsvr32.exe"
+            regsvr32Process.StartInfo.FileName = SYSWOW64folder & "regsvr32.exe"
             ' /U unregisters and /S suppresses regsvr32's message boxes, so the user sees no
             ' confirmation either way.
-            wizardProcess.StartInfo.Arguments = "/U /S " & sFolderx64 & "netvecam.ax"
-            wizardProcess.StartInfo.UseShellExecute = False
-            wizardProcess.StartInfo.RedirectStandardOutput = True
-            wizardProcess.StartInfo.CreateNoWindow = True
-            wizardProcess.Start()
-            wizardProcess.WaitForExit()
+            regsvr32Process.StartInfo.Arguments = "/U /S " & SYSWOW64folder & "netvecam.ax"
+            regsvr32Process.StartInfo.UseShellExecute = False
+            regsvr32Process.StartInfo.RedirectStandardOutput = True
+            regsvr32Process.StartInfo.CreateNoWindow = True
+            regsvr32Process.Start()
+            regsvr32Process.WaitForExit()
 
             ' The same Process is reused with only Arguments changed, so it keeps the FileName and
             ' flags set above; WaitForExit keeps the two calls from overlapping.
-            wizardProcess.StartInfo.Arguments = "/U /S " & sFolderx64 & "HD_Dental.ax"
-            wizardProcess.Start()
-            wizardProcess.WaitForExit()
+            regsvr32Process.StartInfo.Arguments = "/U /S " & SYSWOW64folder & "HD_Dental.ax"
+            regsvr32Process.Start()
+            regsvr32Process.WaitForExit()
 
         Else If Not Environment.Is64BitOperatingSystem Then
 
-            wizardProcess.StartInfo.FileName = sFolderx86 & "regsvr32.exe"
-            wizardProcess.StartInfo.Arguments = "/U /S " & sFolderx86 & "netvecam.ax"
-            wizardProcess.StartInfo.UseShellExecute = False
-            wizardProcess.StartInfo.RedirectStandardOutput = True
-            wizardProcess.StartInfo.CreateNoWindow = True
-            wizardProcess.Start()
-            wizardProcess.WaitForExit()
+            regsvr32Process.StartInfo.FileName = System32folder & "regsvr32.exe"
+            regsvr32Process.StartInfo.Arguments = "/U /S " & System32folder & "netvecam.ax"
+            regsvr32Process.StartInfo.UseShellExecute = False
+            regsvr32Process.StartInfo.RedirectStandardOutput = True
+            regsvr32Process.StartInfo.CreateNoWindow = True
+            regsvr32Process.Start()
+            regsvr32Process.WaitForExit()
 
-            wizardProcess.StartInfo.Arguments = "/U /S " & sFolderx86 & "HD_Dental.ax"
-            wizardProcess.Start()
-            wizardProcess.WaitForExit()
+            regsvr32Process.StartInfo.Arguments = "/U /S " & System32folder & "HD_Dental.ax"
+            regsvr32Process.Start()
+            regsvr32Process.WaitForExit()
         End If
-        wizardProcess.Dispose()
+        regsvr32Process.Dispose()
 
     End Sub
 
@@ -52,40 +51,40 @@ Public Class SettingsForm
     ''' Same as UnregisterButton_Click without /U: registers the SD filter, then the HD filter.
     ''' </summary>
     Private Sub RegisterButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles RegisterButton.Click
-        Dim sFolderL As String = Environment.GetFolderPath(Environment.SpecialFolder.Windows)
-        Dim sFolderx86 As String = sFolderL & "\System32\"
-        Dim sFolderx64 As String = sFolderL & "\SysWOW64\"
-        Dim wizardProcess As New Process
+        Dim WindowsFolder As String = Environment.GetFolderPath(Environment.SpecialFolder.Windows)
+        Dim System32folder As String = WindowsFolder & "\System32\"
+        Dim SYSWOW64folder As String = WindowsFolder & "\SysWOW64\"
+        Dim regsvr32Process As New Process
         If Environment.Is64BitOperatingSystem Then
 
-            wizardProcess.StartInfo.FileName = sFolderx64 & "regsvr32.exe"
-            wizardProcess.StartInfo.Arguments = "/S " & sFolderx64 & "netvecam.ax"
-            wizardProcess.StartInfo.UseShellExecute = False
-            wizardProcess.StartInfo.RedirectStandardOutput = True
-            wizardProcess.StartInfo.CreateNoWindow = True
-            wizardProcess.Start()
-            wizardProcess.WaitForExit()
+            regsvr32Process.StartInfo.FileName = SYSWOW64folder & "regsvr32.exe"
+            regsvr32Process.StartInfo.Arguments = "/S " & SYSWOW64folder & "netvecam.ax"
+            regsvr32Process.StartInfo.UseShellExecute = False
+            regsvr32Process.StartInfo.RedirectStandardOutput = True
+            regsvr32Process.StartInfo.CreateNoWindow = True
+            regsvr32Process.Start()
+            regsvr32Process.WaitForExit()
 
-            wizardProcess.StartInfo.Arguments = "/S " & sFolderx64 & "HD_Dental.ax"
-            wizardProcess.Start()
-            wizardProcess.WaitForExit()
+            regsvr32Process.StartInfo.Arguments = "/S " & SYSWOW64folder & "HD_Dental.ax"
+            regsvr32Process.Start()
+            regsvr32Process.WaitForExit()
 
         Else If Not Environment.Is64BitOperatingSystem Then
 
-            wizardProcess.StartInfo.FileName = sFolderx86 & "regsvr32.exe"
-            wizardProcess.StartInfo.Arguments = "/S " & sFolderx86 & "netvecam.ax"
-            wizardProcess.StartInfo.UseShellExecute = False
-            wizardProcess.StartInfo.RedirectStandardOutput = True
-            wizardProcess.StartInfo.CreateNoWindow = True
-            wizardProcess.Start()
-            wizardProcess.WaitForExit()
+            regsvr32Process.StartInfo.FileName = System32folder & "regsvr32.exe"
+            regsvr32Process.StartInfo.Arguments = "/S " & System32folder & "netvecam.ax"
+            regsvr32Process.StartInfo.UseShellExecute = False
+            regsvr32Process.StartInfo.RedirectStandardOutput = True
+            regsvr32Process.StartInfo.CreateNoWindow = True
+            regsvr32Process.Start()
+            regsvr32Process.WaitForExit()
 
-            wizardProcess.StartInfo.Arguments = "/S " & sFolderx86 & "HD_Dental.ax"
-            wizardProcess.Start()
-            wizardProcess.WaitForExit()
+            regsvr32Process.StartInfo.Arguments = "/S " & System32folder & "HD_Dental.ax"
+            regsvr32Process.Start()
+            regsvr32Process.WaitForExit()
 
         End If
-        wizardProcess.Dispose()
+        regsvr32Process.Dispose()
 
     End Sub
 
@@ -116,30 +115,30 @@ Public Class SettingsForm
     Private Sub ListButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles FilterListButton.Click
 
         ' Lists the filter files that exist on disk, not whether they are registered.
-        Dim sFolderL As String = Environment.GetFolderPath(Environment.SpecialFolder.Windows)
-        Dim sFolderx86 As String = sFolderL & "\System32\"
-        Dim sFolderx64 As String = sFolderL & "\SysWOW64\"
+        Dim WindowsFolder As String = Environment.GetFolderPath(Environment.SpecialFolder.Windows)
+        Dim System32folder As String = WindowsFolder & "\System32\"
+        Dim SYSWOW64folder As String = WindowsFolder & "\SysWOW64\"
 
         FilterListBox.Items.Clear()
 
         If Environment.Is64BitOperatingSystem Then
             ' The pattern is an exact file name, so each search yields zero or one entry; a
             ' missing file simply adds nothing.
-            For Each File In System.IO.Directory.GetFiles(sFolderx64, "HD_Dental.ax")
+            For Each File In System.IO.Directory.GetFiles(SYSWOW64folder, "HD_Dental.ax")
                 FilterListBox.Items.Add(File & " (HD)")
             Next
 
-            For Each File In System.IO.Directory.GetFiles(sFolderx64, "netvecam.ax")
+            For Each File In System.IO.Directory.GetFiles(SYSWOW64folder, "netvecam.ax")
                 FilterListBox.Items.Add(File & " (SD)")
             Next
 
         Else If Not Environment.Is64BitOperatingSystem Then
 
-            For Each File In System.IO.Directory.GetFiles(sFolderx86, "HD_Dental.ax")
+            For Each File In System.IO.Directory.GetFiles(System32folder, "HD_Dental.ax")
                 FilterListBox.Items.Add(File & " (HD)")
             Next
 
-            For Each File In System.IO.Directory.GetFiles(sFolderx86, "netvecam.ax")
+            For Each File In System.IO.Directory.GetFiles(System32folder, "netvecam.ax")
                 FilterListBox.Items.Add(File & " (SD)")
             Next
 

@@ -1,6 +1,6 @@
 Public Class ServiceForm
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
+    Private Sub ServiceForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
 
         '' Read the Registry and set the values in the form
         Dim valueButton As Object

@@ -1,6 +1,6 @@
 Public Class SettingsForm
 
-    Private Sub AboutForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub SettingsForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
     End Sub
 
     Private Sub UnregisterButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles UnregisterButton.Click
@@ -112,7 +112,7 @@ Public Class SettingsForm
         Call Program.Iris2Disable()
     End Sub
 
-    Private Sub ListButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles FilterListButton.Click
+    Private Sub FilterListButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles FilterListButton.Click
 
         ' Lists the filter files that exist on disk, not whether they are registered.
         Dim WindowsFolder As String = Environment.GetFolderPath(Environment.SpecialFolder.Windows)

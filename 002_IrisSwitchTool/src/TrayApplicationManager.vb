@@ -45,12 +45,12 @@ Public Class TrayApplicationManager
     ''' Registers the HD driver before unregistering the classic one. The tray icon is not changed
     ''' here; only a double-click changes it.
     ''' </summary>
-    Private Sub ToolStripIrisHD_Click(sender As Object, e As EventArgs) Handles IrisHDMenuItem.Click
+    Private Sub IrisHDMenuItem_Click(sender As Object, e As EventArgs) Handles IrisHDMenuItem.Click
         IrisHD()
         Iris2Disable()
     End Sub
 
-    Private Sub ToolStripIrisSD_Click(sender As Object, e As EventArgs) Handles IrisSDMenuItem.Click
+    Private Sub IrisSDMenuItem_Click(sender As Object, e As EventArgs) Handles IrisSDMenuItem.Click
         Iris2()
         IrisHDDisable()
     End Sub
@@ -67,7 +67,7 @@ Public Class TrayApplicationManager
     End Sub
 
     'User double clicks on tray icon, which happens first, mouse down event then mouse click event. We will not use single click, but rather double click events, as "click" means a "click + mouse up", and it likes to hang for a follow up click event.
-    Private Sub DoubleClickMenu(ByVal sender As Object, ByVal e As System.EventArgs) Handles TrayIcon.MouseDoubleClick
+    Private Sub TrayIcon_MouseDoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles TrayIcon.MouseDoubleClick
         ' Switches to whichever camera is not active now. Unlike the menu handlers, this disables
         ' the current driver before enabling the other one.
         If isIris2() Then

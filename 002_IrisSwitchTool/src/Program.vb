@@ -79,8 +79,8 @@ Module Program
         Try
             ' If VideoDeviceDesc is absent, GetValue returns Nothing and ToString throws. The
             ' Catch then skips every write below, and the settings stay as they were.
-            Dim x = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\SOFTWARE\Eaglesoft\Chairside\Video\WDM", "VideoDeviceDesc", Nothing).ToString
-            If x IsNot Nothing Then
+            Dim VideoDeviceDesc = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\SOFTWARE\Eaglesoft\Chairside\Video\WDM", "VideoDeviceDesc", Nothing).ToString
+            If VideoDeviceDesc IsNot Nothing Then
                 ' Brightness, Contrast, Hue, Saturation and Sharpness are written as DWORDs with
                 ' the classic camera's values. IrisHD writes its own set to the same names.
                 My.Computer.Registry.SetValue("HKEY_CURRENT_USER\SOFTWARE\Eaglesoft\Chairside\Video\WDM", "VideoDeviceDesc", "Iris", Microsoft.Win32.RegistryValueKind.String)
@@ -151,7 +151,6 @@ Module Program
         Dim SYSWOW64folder As String = WindowsFolder & "\SysWOW64\"
 
         Dim p As New Process()
-        Dim d As New Process()
         If Environment.Is64BitOperatingSystem = True Then
             p.StartInfo.FileName = SYSWOW64folder & "regsvr32.exe"
             p.StartInfo.Arguments = "/s " + System32folder & "HD_Dental.ax"
@@ -176,8 +175,8 @@ Module Program
         Try
             ' Same guard as in Iris2: without VideoDeviceDesc, ToString throws and nothing below
             ' is written.
-            Dim x = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\SOFTWARE\Eaglesoft\Chairside\Video\WDM", "VideoDeviceDesc", Nothing).ToString
-            If x IsNot Nothing Then
+            Dim VideoDeviceDesc = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\SOFTWARE\Eaglesoft\Chairside\Video\WDM", "VideoDeviceDesc", Nothing).ToString
+            If VideoDeviceDesc IsNot Nothing Then
 
                 'Iris HD Eaglesoft values
                 My.Computer.Registry.SetValue("HKEY_CURRENT_USER\SOFTWARE\Eaglesoft\Chairside\Video\WDM", "VideoDeviceDesc", "Iris HD", Microsoft.Win32.RegistryValueKind.String)

@@ -10,8 +10,6 @@ Public Class ServiceForm
         valueMode = My.Computer.Registry.GetValue("HKEY_LOCAL_MACHINE\SOFTWARE\Wow6432Node\NET GmbH\HD Dental", "GP_Mode", Nothing)
         Dim valueDuration As Object
         valueDuration = My.Computer.Registry.GetValue("HKEY_LOCAL_MACHINE\SOFTWARE\Wow6432Node\NET GmbH\HD Dental", "GP_PulseTime", Nothing)
-        Dim valueGPActiveHighLow As Object
-        valueGPActiveHighLow = My.Computer.Registry.GetValue("HKEY_LOCAL_MACHINE\SOFTWARE\Wow6432Node\NET GmbH\HD Dental", "GP_ActivHighLow", Nothing)
 
         ' Set the Values from the Registry in the Form
         Me.ButtonComboBox.SelectedIndex = valueButton - 1
